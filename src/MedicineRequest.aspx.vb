@@ -13,7 +13,7 @@ Imports Cylaza.Mediware.CAS.SqlDataLayer
 Imports System.Collections.Generic
 
 
-Partial Class NS_MedicineRequest
+Partial Public Class NS_MedicineRequest
     Inherits System.Web.UI.Page
     Dim _DtDoct As New DataTable
     Dim _DtPharmacy As New DataTable
@@ -900,6 +900,7 @@ bottomPayMnthod:        If Not IsDBNull(PatientDt.Rows(0)("PTC_TYPE")) Then
         If Not IsPostBack Then
             Dim DoctorBLLObj As New DoctorBLL
             LoadPharmacy()
+            LoadCommonMed()
             If Request("CallFrom") = "PMR" Then
                 FillRepeater(Request("reqid").ToString, "")
                 _genfun.RunScript(Me, " $('.pmr').show();", False)

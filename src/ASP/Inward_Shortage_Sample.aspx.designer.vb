@@ -18,7 +18,7 @@ Partial Public Class ns_medicinerequest_aspx
         Dim __parser As System.Web.UI.IParserAccessor = CType(__ctrl, System.Web.UI.IParserAccessor)
 
         __parser.AddParsedSubObject(__ctrl17)
-        Dim __ctrl18 As System.Web.UI.HtmlControls.HtmlTableCell = Me.__BuildControl__control18()
+        Dim __ctrl18 As System.Web.UI.HtmlControls.HtmlInputHidden = Me.__BuildControl__control18()
         __parser.AddParsedSubObject(__ctrl18)
         Dim __ctrl19 As System.Web.UI.DataBoundLiteralControl = Me.__BuildControl__control19()
         __parser.AddParsedSubObject(__ctrl19)

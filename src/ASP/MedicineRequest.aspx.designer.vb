@@ -8,6 +8,7 @@ Imports System.Web.UI.WebControls
 Namespace ASP
 Partial Public Class ns_medicinerequest_aspx
     Inherits Global.NS_MedicineRequest
+    Implements System.Web.SessionState.IRequiresSessionState
 
     Private Shared __initialized As Boolean
     Private Shared __stringResource As Object

@@ -7,12 +7,6 @@ Namespace ASP
 Partial Public Class ns_medicinerequest_aspx
     Inherits Global.NS_MedicineRequest
 
-    Protected WithEvents RptItemDetails As Global.System.Web.UI.WebControls.Repeater
-    Protected WithEvents btnView As Global.System.Web.UI.WebControls.Button
-    Protected WithEvents btSave As Global.System.Web.UI.WebControls.Button
-    Protected WithEvents btndummy As Global.System.Web.UI.WebControls.Button
-    Protected WithEvents UpdatePanel1 As Global.System.Web.UI.UpdatePanel
-    Protected WithEvents MedicineRequest As Global.System.Web.UI.HtmlControls.HtmlForm
 
     <DebuggerNonUserCode()>
     Private Sub __BuildControl__control75(ByVal __ctrl As Control)
