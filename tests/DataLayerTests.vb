@@ -115,7 +115,7 @@ Public Class DataLayerTests
 
     <Fact>
     Public Sub MenusAndDeleteRights()
-        Dim menus = (New MenuBLL).GetUserMenuData("TH", "TU1", "Test Nurse", "NS", "S", "")
+        Dim menus = (New MenuBLL).GetUserMenuData("TH", "TU2", "Test Clerk", "NS", "S", "")
         Assert.Equal(New String() {"ALLOWTODELETE", "MRCAN", "PAYMNTMODEEDIT"}, menus.Rows.Cast(Of DataRow).Select(Function(r) r("CMENU_UNIQUEID").ToString).OrderBy(Function(s) s).ToArray)
         Assert.Equal(0, (New MenuBLL).GetUserMenuData("TH", "TU1", "Test Nurse", "CA", "S", "").Rows.Count)
         Assert.True((New MenuBLL).GetMenuFromUniqId("MRCAN", "").Rows.Count > 0)

@@ -42,8 +42,8 @@ INSERT INTO allergies VALUES ('TP1', 'TG3');
 INSERT INTO med_packages VALUES ('TCO1', 'Tpack Fever'), ('TCO2', 'Tpack Mixed');
 INSERT INTO med_package_items VALUES ('TCO1', 'TM1', 10), ('TCO1', 'TM2', 2), ('TCO2', 'TM1', 1), ('TCO2', 'TM5', 1), ('TCO2', 'TM3', 1);
 INSERT INTO menus VALUES ('MRCAN', 'TX', 'Medicine request cancel') ON CONFLICT DO NOTHING;
-INSERT INTO user_menus VALUES ('TH', 'TU1', 'NS', 'MRCAN', 'Y'), ('TH', 'TU1', 'NS', 'PAYMNTMODEEDIT', 'N'), ('TH', 'TU1', 'NS', 'ALLOWTODELETE', 'N'),
-  ('TH', 'TU2', 'NS', 'MRCAN', 'N'), ('TH', 'TU1', 'PB', 'ALLOW_LOOSE_ONLY_FOR_BREAKABLE_ITEM', 'N');
+INSERT INTO user_menus VALUES ('TH', 'TU1', 'NS', 'MRCAN', 'Y'), ('TH', 'TU1', 'PB', 'ALLOW_LOOSE_ONLY_FOR_BREAKABLE_ITEM', 'N'),
+  ('TH', 'TU2', 'NS', 'MRCAN', 'N'), ('TH', 'TU2', 'NS', 'PAYMNTMODEEDIT', 'N'), ('TH', 'TU2', 'NS', 'ALLOWTODELETE', 'N');
 -- A billed request, a doctor's pending one (PMR) and a discharge-summary one for TIP1.
 INSERT INTO med_requests (req_no, ho_code, pt_no, ip_no, do_code, ph_code, ou_code, req_date, priority, dis_advice, payment_mode, remarks, user_code, status, module)
   VALUES ('TR1', 'TH', 'TP1', 'TIP1', 'TD1', 'TPH1', 'TNS1', now() - interval '3 hours', 'L', 'N', 'I', 'first', 'TU1', 'N', 'NS'),
