@@ -79,12 +79,12 @@ Public Class DataLayerTests
     <Fact>
     Public Sub PreviousRequestsAndTheirLinesReadBackWithSaleAndCancelQuantities()
         Dim previous = requests.GetMedReqMasterDetailsByIpNo("TIP1")
-        Assert.Equal(New String() {"TR2", "TR1"}, previous.Rows.Cast(Of DataRow).Select(Function(r) r("ReqNo").ToString).ToArray)
-        Assert.Equal("P", previous.Rows(0)("DRC_CANCEL"))
-        Assert.Equal("N", previous.Rows(0)("billed"))
-        Assert.Equal("Y", previous.Rows(1)("billed"))
-        Assert.Equal("Test Pharmacy|Tdoc Alpha|Test Nurse|I", String.Join("|", previous.Rows(1)("PharmacyName"), previous.Rows(1)("DoctorName"),
-                                                                           previous.Rows(1)("UserName"), previous.Rows(1)("PaymentMode")))
+        Assert.Equal(New String() {"TR3", "TR2", "TR1"}, previous.Rows.Cast(Of DataRow).Select(Function(r) r("ReqNo").ToString).ToArray)
+        Assert.Equal("P", previous.Rows(1)("DRC_CANCEL"))
+        Assert.Equal("N", previous.Rows(1)("billed"))
+        Assert.Equal("Y", previous.Rows(2)("billed"))
+        Assert.Equal("Test Pharmacy|Tdoc Alpha|Test Nurse|I", String.Join("|", previous.Rows(2)("PharmacyName"), previous.Rows(2)("DoctorName"),
+                                                                           previous.Rows(2)("UserName"), previous.Rows(2)("PaymentMode")))
         Dim lines = requests.GetAllDataFromDetails("TR1")
         Assert.Equal("B100", lines.Rows(0)("BILLNO"))
         Assert.Equal(1, lines.Rows(1)("SaleQty"))

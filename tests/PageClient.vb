@@ -68,12 +68,13 @@ Public Class PageClient
         Return result
     End Function
 
-    ''' <summary>Posts the form back with the given fields changed (short names work: see Name), as a click on
+    ''' <summary>Posts the form back with the given fields changed (short names work: see Name; Nothing leaves a field out, as an unchecked box), as a click on
     ''' the button named by clicked (an image button gets .x and .y).</summary>
     Public Function Post(ByVal clicked As String, ByVal ParamArray changes() As String) As PageClient
         Dim form = Fields()
         For i As Integer = 0 To changes.Length - 2 Step 2
-            form(If(form.ContainsKey(changes(i)), changes(i), Name(changes(i)))) = changes(i + 1)
+            Dim full = If(form.ContainsKey(changes(i)), changes(i), Name(changes(i)))
+            If changes(i + 1) Is Nothing Then form.Remove(full) Else form(full) = changes(i + 1)
         Next
         If clicked <> "" Then
             Dim full = Name(clicked)

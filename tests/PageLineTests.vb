@@ -8,12 +8,13 @@ Public Class PageLineTests
 
     ''' <summary>Fills the entry row with a medicine (as the searches and the amount script do) and clicks Add.</summary>
     Public Shared Function AddLine(ByVal page As PageClient, ByVal genericCode As String, ByVal medicineCode As String, ByVal qty As String,
-                                   Optional ByVal loose As String = "", Optional ByVal clicked As String = "imgAdd") As PageClient
+                                   Optional ByVal loose As String = "", Optional ByVal clicked As String = "imgAdd",
+                                   Optional ByVal pharmacy As String = "TPH1") As PageClient
         Dim m = TestData.Value("SELECT g.gen_name || '|' || m.itc_desc || '|' || m.price || '|' || m.breakable || '|' || m.break_qty FROM medicines m " &
                                "JOIN generics g ON g.gen_code = m.gen_code WHERE m.itc_code = @p0", If(medicineCode = "", "TM1", medicineCode)).Split("|"c)
         Dim amount = Val(m(2)) * Val(qty) + If(Val(m(4)) > 0, Val(m(2)) / Val(m(4)) * Val(loose), 0)
         Return page.Post(clicked, "TxtGenericName", If(genericCode = "", "", m(0)), "hidFootGenericCode", genericCode, "TxtMedicineName", If(medicineCode = "", "", m(1)),
-                         "hidFootMedicineCode", medicineCode, "DdlPharmasyrpt", "TPH1", "TxtQty", qty, "TxtLoose", loose, "TxtAmount", amount.ToString("0.00"),
+                         "hidFootMedicineCode", medicineCode, "DdlPharmasyrpt", pharmacy, "TxtQty", qty, "TxtLoose", loose, "TxtAmount", amount.ToString("0.00"),
                          "HidUnitAmount", m(2), "hidbreakable", m(3), "hidbreakableQty", m(4), "hidMrpTypeF", "S", "hidStripF", "10", "hidPackF", "1")
     End Function
 

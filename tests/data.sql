@@ -44,10 +44,12 @@ INSERT INTO med_package_items VALUES ('TCO1', 'TM1', 10), ('TCO1', 'TM2', 2), ('
 INSERT INTO menus VALUES ('MRCAN', 'TX', 'Medicine request cancel') ON CONFLICT DO NOTHING;
 INSERT INTO user_menus VALUES ('TH', 'TU1', 'NS', 'MRCAN', 'Y'), ('TH', 'TU1', 'PB', 'ALLOW_LOOSE_ONLY_FOR_BREAKABLE_ITEM', 'N'),
   ('TH', 'TU2', 'NS', 'MRCAN', 'N'), ('TH', 'TU2', 'NS', 'PAYMNTMODEEDIT', 'N'), ('TH', 'TU2', 'NS', 'ALLOWTODELETE', 'N');
--- A billed request, a doctor's pending one (PMR) and a discharge-summary one for TIP1.
+-- A billed request, a doctor's pending one (PMR) and a discharge-summary one with a cancelled line, all of TIP1.
 INSERT INTO med_requests (req_no, ho_code, pt_no, ip_no, do_code, ph_code, ou_code, req_date, priority, dis_advice, payment_mode, remarks, user_code, status, module)
   VALUES ('TR1', 'TH', 'TP1', 'TIP1', 'TD1', 'TPH1', 'TNS1', now() - interval '3 hours', 'L', 'N', 'I', 'first', 'TU1', 'N', 'NS'),
-         ('TR2', 'TH', 'TP1', 'TIP1', 'TD2', 'TPH1', 'TNS1', now() - interval '2 hours', 'L', 'Y', 'I', NULL, 'TU1', 'P', 'PI');
-INSERT INTO med_request_lines (req_no, item_slno, itc_code, ph_code, qty, loose, unit_amount, amount, sale_qty, cancel_qty, bill_no)
-  VALUES ('TR1', 1, 'TM1', 'TPH1', 4, 0, 2.50, 10.00, 4, 0, 'B100'), ('TR1', 2, 'TM2', 'TPH1', 3, 0, 6.00, 18.00, 1, 0, 'B100'),
-         ('TR2', 1, 'TM2', 'TPH1', 2, 0, 6.00, 12.00, 0, 0, NULL);
+         ('TR2', 'TH', 'TP1', 'TIP1', 'TD2', 'TPH1', 'TNS1', now() - interval '2 hours', 'L', 'Y', 'I', NULL, 'TU1', 'P', 'PI'),
+         ('TR3', 'TH', 'TP1', 'TIP1', 'TD1', 'TPH1', 'TNS1', now() - interval '1 hours', 'L', 'N', 'I', NULL, 'TU1', 'N', 'DS');
+INSERT INTO med_request_lines (req_no, item_slno, itc_code, ph_code, qty, loose, unit_amount, amount, sale_qty, sale_loose, cancel_qty, bill_no, canceled)
+  VALUES ('TR1', 1, 'TM1', 'TPH1', 4, 0, 2.50, 10.00, 4, 0, 0, 'B100', 'N'), ('TR1', 2, 'TM2', 'TPH1', 3, 2, 6.00, 18.00, 1, 1, 0, 'B100', 'N'),
+         ('TR2', 1, 'TM2', 'TPH1', 2, 0, 6.00, 12.00, 0, 0, 0, NULL, 'N'),
+         ('TR3', 1, 'TM3', 'TPH1', 1, 0, 1.00, 1.00, 0, 0, 1, NULL, 'Y'), ('TR3', 2, 'TM1', 'TPH1', 2, 0, 2.50, 5.00, 0, 0, 0, NULL, 'N');
