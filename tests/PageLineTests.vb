@@ -9,7 +9,7 @@ Public Class PageLineTests
     ''' <summary>Fills the entry row with a medicine (as the searches and the amount script do) and clicks Add.</summary>
     Public Shared Function AddLine(ByVal page As PageClient, ByVal genericCode As String, ByVal medicineCode As String, ByVal qty As String,
                                    Optional ByVal loose As String = "", Optional ByVal clicked As String = "imgAdd",
-                                   Optional ByVal pharmacy As String = "TPH1") As PageClient
+                                   Optional ByVal pharmacy As String = "0") As PageClient
         Dim m = TestData.Value("SELECT g.gen_name || '|' || m.itc_desc || '|' || m.price || '|' || m.breakable || '|' || m.break_qty FROM medicines m " &
                                "JOIN generics g ON g.gen_code = m.gen_code WHERE m.itc_code = @p0", If(medicineCode = "", "TM1", medicineCode)).Split("|"c)
         Dim amount = Val(m(2)) * Val(qty) + If(Val(m(4)) > 0, Val(m(2)) / Val(m(4)) * Val(loose), 0)

@@ -10,7 +10,7 @@ Public Class PagePreviousTests
     <Fact>
     Public Sub ViewPreviousShowsEachRequestsMedicinesWithTheirStatusAndBackReturns()
         Dim page = (New PageClient).Open(PageClient.InPatient).Post("btnView")
-        Dim statuses = Regex.Matches(page.Html, ">\s*(Billed|Pending|Cancelled|Partially billed)\s*<").Cast(Of Match)().Select(Function(m) m.Groups(1).Value).ToArray
+        Dim statuses = Regex.Matches(page.Html, "<td style=""white-space:initial"">\s*(Billed|Pending|Cancelled|Partially billed)\s*</td>").Cast(Of Match)().Select(Function(m) m.Groups(1).Value).ToArray
         Assert.Equal({"Cancelled", "Pending", "Pending", "Billed", "Partially billed"}, statuses)
         Assert.Contains("(Request From Doctor)", page.Html)
         Assert.Single(Regex.Matches(page.Html, "billed\.png""[^>]*style=''"))   ' TR1 is billed

@@ -123,6 +123,7 @@ Namespace Cylaza.Mediware.CAS.Core
                     End If
                     For Each line As IPMedicineRequestDto In lines
                         If line.IsSaved AndAlso line.IsBilled Then Continue For
+                        If line.PhCode = "" OrElse line.PhCode = "0" Then line.PhCode = head.PhCode   ' no pharmacy of its own chosen
                         If line.IsSaved AndAlso line.IsRemoved Then
                             DataAccess.Execute(conn, tx, "UPDATE med_request_lines SET canceled = 'Y', cancel_reason = @p2, cancel_qty = qty - sale_qty, " &
                                 "cancel_loose = loose - sale_loose WHERE req_no = @p0 AND item_slno = @p1 AND canceled = 'N'", reqNo, line.SaveOrder, head.CancelReason)
