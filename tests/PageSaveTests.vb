@@ -55,7 +55,7 @@ Public Class PageSaveTests
 
     <Fact>
     Public Sub CareDeskSaveIsStoredAgainstTheVisitAndTheCountersOutlet()
-        Dim page = Saved("EntryFrom=CA&Pt_No=TP2&VisitNo=TV1&VisitDate=" & Date.Today.ToString("dd\/MM\/yyyy"), "TM1")
+        Dim page = Saved("EntryFrom=CA&DoCode=TD1&Pt_No=TP2&VisitNo=TV1&VisitDate=" & Date.Today.ToString("dd\/MM\/yyyy"), "TM1")
         Assert.Contains("Request No: TH-1", page.Html)
         Assert.Equal("TP2|TV1|TPO1|CA|", TestData.Value("SELECT pt_no || '|' || vsc_slno || '|' || ou_code || '|' || module || '|' || coalesce(ip_no, '') FROM med_requests WHERE req_no = 'TH-1'"))
     End Sub

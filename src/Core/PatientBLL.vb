@@ -47,10 +47,10 @@ Namespace Cylaza.Mediware.CAS.Core
     End Class
 
     Public Class DoctorBLL
-        ''' <summary>Doctors by code and by the start of the name; an empty value does not filter.</summary>
+        ''' <summary>Doctors by code or by the start of the name (none where neither is given).</summary>
         Public Function GetUserWiseDoctors(ByVal userCode As String, ByVal doCode As String, ByVal docName As String) As DataTable
             Return DataAccess.GetTable("SELECT do_code AS ""DoCode"", doc_name AS ""DocName"" FROM doctors WHERE (coalesce(@p0, '') = '' OR do_code = @p0) " &
-                                       "AND (coalesce(@p1, '') = '' OR doc_name ILIKE @p1 || '%') ORDER BY doc_name", doCode, docName)
+                                       "AND (coalesce(@p1, '') = '' OR doc_name ILIKE @p1 || '%') AND (coalesce(@p0, '') <> '' OR coalesce(@p1, '') <> '') ORDER BY doc_name", doCode, docName)
         End Function
     End Class
 
