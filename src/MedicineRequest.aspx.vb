@@ -396,7 +396,7 @@ bottomPayMnthod:        If Not IsDBNull(PatientDt.Rows(0)("PTC_TYPE")) Then
                 DdlPharmasy.Enabled = False
                 If dtCurrRecord.Select("ReqNo='" & ReqNo & "'").Count <> 0 Then
                     Dim dtdisadv As String = "N"
-                    dtdisadv = dtCurrRecord.Rows(0)("DisAdvice")
+                    dtdisadv = dtCurrRecord.Select("ReqNo='" & ReqNo & "'")(0)("DisAdvice")
                     If dtdisadv <> "" Then
                         If dtdisadv = "Y" Then
                             chkadvondis.Checked = True

@@ -63,6 +63,7 @@ Public Class PagePreviousTests
     Public Sub PmrLoadsTheDoctorsRequestFixesItsPharmacyChecksALinesPharmacyAndConfirmsIt()
         Dim page = (New PageClient).Open(PageClient.InPatient & "&CallFrom=PMR&reqid=TR2")
         Assert.Equal({"TM2"}, PageLineTests.Lines(page))
+        Assert.Equal("on", page.Value("chkadvondis"))   ' TR2's advice on discharge
         Assert.Matches("<select name=""DdlPharmasy"" disabled=""disabled""[^>]*>.*?<option selected=""selected"" value=""TPH1"">", page.Html.Replace(vbCr, "").Replace(vbLf, ""))
         Assert.Contains("Selected Medicine Not Available in this Pharmacy", PageLineTests.AddLine(page, "TG2", "TM2", "1", pharmacy:="TPH2").Html)
         Assert.Contains("Request No: TR2", PageLineTests.AddLine(page, "TG1", "TM1", "2").Post("btSave").Html)
