@@ -31,7 +31,7 @@ Namespace Cylaza.Mediware.CAS.Core
     Public Class CASettingsBLL
         ''' <summary>The care desk counter's parameters.</summary>
         Public Function LoadParameters(ByVal counterCode As String) As DataTable
-            Return DataAccess.GetTable("SELECT multi_pharm_req AS ""CAC_REQUIREDMULTIPHARMREQ"", req_ou_code AS ""CAC_REQOUCODE"" FROM counters WHERE cac_code = @p0", counterCode)
+            Return DataAccess.GetTable("SELECT multi_pharm_req AS ""CAC_REQUIREDMULTIPHARMREQ"" FROM counters WHERE cac_code = @p0", counterCode)
         End Function
 
         ''' <summary>Pharmacies, of the code where one is given, with the active flag given.</summary>
