@@ -10,6 +10,8 @@ Namespace Cylaza.Mediware.CAS.Core
             "to_char(r.req_date, 'DD/MM/YYYY HH12:MI AM') AS ""RequestDate"", r.priority AS ""Priority"", r.dis_advice AS ""DisAdvice"", " &
             "r.status AS ""DRC_CANCEL"", u.user_name AS ""UserName"", CASE WHEN EXISTS (SELECT 1 FROM med_request_lines l WHERE l.req_no = r.req_no " &
             "AND l.bill_no IS NOT NULL) THEN 'Y' ELSE 'N' END AS ""billed"""
+        ''' <summary>A line's amount: @p5 (unit price) times @p3 (quantity), and @p4 loose pieces of a breakable unit of m.</summary>
+        Private Const LineAmount As String = "round(@p5 * @p3 + CASE WHEN m.break_qty > 0 THEN @p5 / m.break_qty * @p4 ELSE 0 END, 2)"
         Private Const RequestTables As String = " FROM med_requests r LEFT JOIN pharmacies ph ON ph.ph_code = r.ph_code LEFT JOIN doctors d ON d.do_code = r.do_code " &
             "LEFT JOIN users u ON u.user_code = r.user_code "
 
@@ -85,7 +87,7 @@ Namespace Cylaza.Mediware.CAS.Core
 
         ''' <summary>The number the hospital's next request will get.</summary>
         Public Function GetMedRequestNumber(ByVal hoCode As String) As String
-            Return hoCode & "-" & (Val(DataAccess.GetValue("SELECT coalesce(max(last_no), 0) FROM request_numbers WHERE ho_code = @p0", hoCode)) + 1)
+            Return RequestNumber(hoCode, Val(DataAccess.GetValue("SELECT coalesce(max(last_no), 0) FROM request_numbers WHERE ho_code = @p0", hoCode)) + 1)
         End Function
 
         Public Function SaveMedicineRequest(ByVal head As IPMedicineRequestDto, ByVal lines As List(Of IPMedicineRequestDto), ByVal entryFrom As String, ByVal extra As String) As String
@@ -114,7 +116,7 @@ Namespace Cylaza.Mediware.CAS.Core
                             head.DisReqStat, head.paymentMode, head.MedRemarks, head.UserCode, NullIfEmpty(head.CO_Code), confirm) = 0 Then
                         Using cmd As NpgsqlCommand = DataAccess.Command(conn, tx, "INSERT INTO request_numbers (ho_code, last_no) VALUES (@p0, 1) " &
                                 "ON CONFLICT (ho_code) DO UPDATE SET last_no = request_numbers.last_no + 1 RETURNING last_no", New Object() {head.MultiHospitalCode})
-                            reqNo = head.MultiHospitalCode & "-" & cmd.ExecuteScalar().ToString
+                            reqNo = RequestNumber(head.MultiHospitalCode, cmd.ExecuteScalar())
                         End Using
                         DataAccess.Execute(conn, tx, "INSERT INTO med_requests (req_no, ho_code, pt_no, ip_no, vsc_slno, do_code, ph_code, ou_code, priority, dis_advice, " &
                             "payment_mode, remarks, user_code, module, co_code) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10, @p11, @p12, @p13, @p14)",
@@ -129,13 +131,13 @@ Namespace Cylaza.Mediware.CAS.Core
                                 "cancel_loose = loose - sale_loose WHERE req_no = @p0 AND item_slno = @p1 AND canceled = 'N'", reqNo, line.SaveOrder, head.CancelReason)
                         ElseIf line.IsSaved AndAlso line.IsEdited Then
                             DataAccess.Execute(conn, tx, "UPDATE med_request_lines l SET ph_code = @p2, qty = @p3, loose = @p4, unit_amount = @p5, " &
-                                "amount = round(@p5 * @p3 + CASE WHEN m.break_qty > 0 THEN @p5 / m.break_qty * @p4 ELSE 0 END, 2) FROM medicines m " &
+                                "amount = " & LineAmount & " FROM medicines m " &
                                 "WHERE m.itc_code = l.itc_code AND l.req_no = @p0 AND l.item_slno = @p1 AND l.canceled = 'N'",
                                 reqNo, line.SaveOrder, line.PhCode, line.Qty, line.Loose, line.UnitAmount)
                         ElseIf Not line.IsSaved AndAlso Not line.IsRemoved Then
                             DataAccess.Execute(conn, tx, "INSERT INTO med_request_lines (req_no, item_slno, itc_code, ph_code, qty, loose, unit_amount, amount) " &
                                 "SELECT @p0, (SELECT coalesce(max(item_slno), 0) + 1 FROM med_request_lines WHERE req_no = @p0), m.itc_code, @p2, @p3, @p4, @p5, " &
-                                "round(@p5 * @p3 + CASE WHEN m.break_qty > 0 THEN @p5 / m.break_qty * @p4 ELSE 0 END, 2) FROM medicines m WHERE m.itc_code = @p1",
+                                LineAmount & " FROM medicines m WHERE m.itc_code = @p1",
                                 reqNo, line.MedicineCode, line.PhCode, line.Qty, line.Loose, line.UnitAmount)
                         End If
                     Next
@@ -149,6 +151,10 @@ Namespace Cylaza.Mediware.CAS.Core
                 genFun.AddToLogFile("Method : Save, Exception: " & ex.Message, ex, "", "")
                 Return "False"
             End Try
+        End Function
+
+        Private Shared Function RequestNumber(ByVal hoCode As String, ByVal number As Object) As String
+            Return hoCode & "-" & number.ToString
         End Function
 
         Private Shared Function NullIfEmpty(ByVal value As String) As String
