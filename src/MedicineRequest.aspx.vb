@@ -167,9 +167,9 @@ bottomPayMnthod:        If Not IsDBNull(PatientDt.Rows(0)("PTC_TYPE")) Then
             End If
             PatTmpVal = PatTmpVal + "</span>"
             If hdnEntryFrom.Value <> "CA" Then
-                divLbl_PatientName.InnerHtml = PatientDt.Rows(0)("PatientName") & ",    " & PatTmpVal
+                divLbl_PatientName.InnerHtml = HttpUtility.HtmlEncode(PatientDt.Rows(0)("PatientName")) & ",    " & PatTmpVal
             Else
-                divLbl_PatientName.InnerHtml = PatientDt.Rows(0)("PTC_PTNAME") & ",    " & PatTmpVal
+                divLbl_PatientName.InnerHtml = HttpUtility.HtmlEncode(PatientDt.Rows(0)("PTC_PTNAME")) & ",    " & PatTmpVal
             End If
             Dim strReqNo As String = ""
 
@@ -425,7 +425,7 @@ bottomPayMnthod:        If Not IsDBNull(PatientDt.Rows(0)("PTC_TYPE")) Then
                             drMed("Status") = "Cancelled"
                         ElseIf (drMed("Qty") <= (drMed("SaleQty") + drMed("DRN_CANCELQTY")) And drMed("Qty") > 0) Or (drMed("Loose") <= (drMed("Saleloose") + drMed("Drn_Cancelloose")) And drMed("Loose") > 0) Then  'billed
                             drMed("Status") = "Billed"
-                        ElseIf (drMed("SaleQty") = "0" Or drMed("SaleLoose") = "0") Then 'pending
+                        ElseIf (drMed("SaleQty") = "0" And drMed("SaleLoose") = "0") Then 'pending
                             drMed("Status") = "Pending"
                         Else    'partially billed
                             drMed("Status") = "Partially billed"
@@ -1012,6 +1012,8 @@ bottomPayMnthod:        If Not IsDBNull(PatientDt.Rows(0)("PTC_TYPE")) Then
 
             Return True
         Catch ex As Exception
+            _genfun.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name & _
+                       " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
             Return False
         End Try
     End Function
@@ -1031,6 +1033,8 @@ bottomPayMnthod:        If Not IsDBNull(PatientDt.Rows(0)("PTC_TYPE")) Then
             rblist.Items.Insert(0, New ListItem("--Select--", "0"))
             Return True
         Catch ex As Exception
+            _genfun.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name & _
+                       " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
             Return False
         End Try
     End Function
@@ -1447,6 +1451,7 @@ bottomPayMnthod:        If Not IsDBNull(PatientDt.Rows(0)("PTC_TYPE")) Then
             Dim imgAdd As ImageButton = CType(RptAddItems.Controls(RptAddItems.Controls.Count - 1).Controls(0).FindControl("imgAdd"), ImageButton)
             Dim ecmdEventargs As New CommandEventArgs(imgAdd.CommandName, imgAdd.CommandArgument)
             Dim ecmdRepEventArgs As New RepeaterCommandEventArgs(CType(RptAddItems.Controls(RptAddItems.Controls.Count - 1), RepeaterItem), imgAdd, ecmdEventargs)
+            Me.ViewState.Remove("Added")
             RptAddItems_ItemCommand(imgAdd, ecmdRepEventArgs)
             If Me.ViewState("Added") = "Y" Then
                 SaveMedicineRequest()

@@ -31,6 +31,8 @@ Public Class PageSaveTests
         Assert.Contains("Please Select A Pharmacy", page.Post("btSave", "txtDocName", "Tdoc Alpha", "HidDocCode", "TD1", "DdlPharmasy", "0").Html)
         Assert.Contains("Please Select Medicine", (New PageClient).Open(PageClient.InPatient).Post("btSave").Html)
         Assert.Contains("Set Quantity Greater Than 0 for Tmed Amoxy Cap", PageLineTests.AddLine((New PageClient).Open(PageClient.InPatient), "TG2", "TM2", "0").Post("btSave").Html)
+        page = PageLineTests.AddLine((New PageClient).Open(PageClient.InPatient), "TG1", "TM1", "2")
+        Assert.Contains("Quantity cannot be blank", PageLineTests.AddLine(page, "TG2", "TM2", "", clicked:="btSave").Html)   ' the entry row's line is refused: no save
         Assert.Equal("0", TestData.Value("SELECT count(*) FROM med_requests WHERE ho_code = 'TH' AND req_no LIKE 'TH-%'"))
     End Sub
 
