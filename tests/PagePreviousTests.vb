@@ -27,8 +27,9 @@ Public Class PagePreviousTests
         Assert.Contains(">first</textarea>", page.Html)
         page = (New PageClient).Open(PageClient.InPatient).Post("btnView").Post("RptItemDetails$ctl01$imgView")
         Assert.Equal({"TM1"}, PageLineTests.Lines(page))
-        Assert.Contains("Request No: TR3", PageLineTests.AddLine(page, "TG2", "TM2", "1").Post("btSave").Html)
+        Assert.Contains("Request No: TR3", PageLineTests.AddLine(page, "TG2", "TM2", "1").Post("btSave", "txtremarks", "patient's own").Html)
         Assert.Equal("TM1,TM2,TM3", TestData.Value("SELECT string_agg(itc_code, ',' ORDER BY itc_code) FROM med_request_lines WHERE req_no = 'TR3'"))
+        Assert.Equal("patient's own", TestData.Value("SELECT remarks FROM med_requests WHERE req_no = 'TR3'"))
     End Sub
 
     <Fact>

@@ -113,7 +113,7 @@ Namespace Cylaza.Mediware.CAS.Core
                     If reqNo = "" OrElse DataAccess.Execute(conn, tx, "UPDATE med_requests SET do_code = @p1, ph_code = @p2, priority = @p3, dis_advice = @p4, " &
                             "payment_mode = coalesce(@p5, payment_mode), remarks = @p6, user_code = @p7, co_code = coalesce(@p8, co_code), " &
                             "status = CASE WHEN @p9 THEN 'N' ELSE status END WHERE req_no = @p0", reqNo, head.DoCode, head.PhCode, head.PriorityStat,
-                            head.DisReqStat, head.paymentMode, head.MedRemarks, head.UserCode, NullIfEmpty(head.CO_Code), confirm) = 0 Then
+                            head.DisReqStat, head.paymentMode, head.MedRemarks.Replace("''", "'"), head.UserCode, NullIfEmpty(head.CO_Code), confirm) = 0 Then
                         Using cmd As NpgsqlCommand = DataAccess.Command(conn, tx, "INSERT INTO request_numbers (ho_code, last_no) VALUES (@p0, 1) " &
                                 "ON CONFLICT (ho_code) DO UPDATE SET last_no = request_numbers.last_no + 1 RETURNING last_no", New Object() {head.MultiHospitalCode})
                             reqNo = RequestNumber(head.MultiHospitalCode, cmd.ExecuteScalar())
@@ -121,7 +121,7 @@ Namespace Cylaza.Mediware.CAS.Core
                         DataAccess.Execute(conn, tx, "INSERT INTO med_requests (req_no, ho_code, pt_no, ip_no, vsc_slno, do_code, ph_code, ou_code, priority, dis_advice, " &
                             "payment_mode, remarks, user_code, module, co_code) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10, @p11, @p12, @p13, @p14)",
                             reqNo, head.MultiHospitalCode, head.PatientNo, NullIfEmpty(head.IPNo), NullIfEmpty(head.VSC_SLNO), head.DoCode, head.PhCode, head.OUCode,
-                            head.PriorityStat, head.DisReqStat, head.paymentMode, head.MedRemarks, head.UserCode, If(entryFrom = "CA", "CA", "NS"), NullIfEmpty(head.CO_Code))
+                            head.PriorityStat, head.DisReqStat, head.paymentMode, head.MedRemarks.Replace("''", "'"), head.UserCode, If(entryFrom = "CA", "CA", "NS"), NullIfEmpty(head.CO_Code))
                     End If
                     For Each line As IPMedicineRequestDto In lines
                         If line.IsSaved AndAlso line.IsBilled Then Continue For
