@@ -364,7 +364,7 @@ bottomPayMnthod:        If Not IsDBNull(PatientDt.Rows(0)("PTC_TYPE")) Then
 
                 dBill = 0
                 If (dtAddItems.Select("Canceled='N'").Count > 0) Then dBill = dtAddItems.Compute("SUM(Amount)", "Canceled='N'")
-                With CType(RptAddItems.Controls(RptAddItems.Controls.Count - 1).Controls(0), Control)
+                With RptAddItems.Controls(RptAddItems.Controls.Count - 1).Controls(0)
                     CType(.FindControl("tdtotal"), System.Web.UI.HtmlControls.HtmlTableCell).InnerHtml = FormatNumber(Val(dBill), ADecimal, TriState.UseDefault, TriState.False, TriState.UseDefault)
                     RptAddItems.Controls(RptAddItems.Controls.Count - 1).Controls(0).FindControl("TxtGenericName").Focus()
                 End With
@@ -479,7 +479,7 @@ bottomPayMnthod:        If Not IsDBNull(PatientDt.Rows(0)("PTC_TYPE")) Then
             End If
             If RptAddItems.Items.Count = 0 Then
                 chk.RunScript(Me, "ShowError('Warning','Please select medicine');", False)
-                With CType(RptAddItems.Controls(RptAddItems.Controls.Count - 1).Controls(0), Control)
+                With RptAddItems.Controls(RptAddItems.Controls.Count - 1).Controls(0)
                     CType(.FindControl("TxtMedicineName"), HtmlInputText).Focus()
                 End With
                 Exit Sub
@@ -868,7 +868,7 @@ bottomPayMnthod:        If Not IsDBNull(PatientDt.Rows(0)("PTC_TYPE")) Then
                     _genfun.RunScript(Me, "ShowError('Error','Generic " & ScriptText(AllergicNsCommMed) & " is Allergic to this Patient');", False)
                 End If
                 amtSum = totalamt
-                With CType(RptAddItems.Controls(RptAddItems.Controls.Count - 1).Controls(0), Control)
+                With RptAddItems.Controls(RptAddItems.Controls.Count - 1).Controls(0)
                     CType(.FindControl("tdtotal"), System.Web.UI.HtmlControls.HtmlTableCell).InnerHtml = amtSum
                 End With
             End If

@@ -15,7 +15,7 @@ Partial Public Class ns_medicinerequest_aspx
     <System.Diagnostics.DebuggerNonUserCodeAttribute()> _
     Private Sub __BuildControl__control16(ByVal __ctrl As System.Web.UI.Control)
         Dim __ctrl17 As System.Web.UI.DataBoundLiteralControl = Me.__BuildControl__control17()
-        Dim __parser As System.Web.UI.IParserAccessor = CType(__ctrl, System.Web.UI.IParserAccessor)
+        Dim __parser As System.Web.UI.IParserAccessor = __ctrl
 
         __parser.AddParsedSubObject(__ctrl17)
         Dim __ctrl18 As System.Web.UI.HtmlControls.HtmlInputHidden = Me.__BuildControl__control18()
@@ -323,7 +323,7 @@ Partial Public Class ns_medicinerequest_aspx
         __ctrl.ApplyStyleSheetSkin(Me.Page)
         __ctrl.ID = "DdlPharmasyrpt"
         __ctrl.CssClass = "input_allocate Mandatory"
-        __ctrl.TabIndex = CType(4, Short)
+        __ctrl.TabIndex = 4
         CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("style", "width:89%")
 
         Me.__BuildControl__control59(__ctrl.Items)
@@ -439,7 +439,7 @@ Partial Public Class ns_medicinerequest_aspx
         CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("style", "white-space:initial;width:5% !important;text-align:right;")
         __ctrl.ID = "LooseFooter"
         CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("class", "Lsclass")
-        Dim __parser As System.Web.UI.IParserAccessor = CType(__ctrl, System.Web.UI.IParserAccessor)
+        Dim __parser As System.Web.UI.IParserAccessor = __ctrl
 
         __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                "))
         Dim __ctrl65 As System.Web.UI.HtmlControls.HtmlInputText = Me.__BuildControl__control65()
@@ -539,7 +539,7 @@ Partial Public Class ns_medicinerequest_aspx
         __ctrl.ImageUrl = "../Img/OK.png"
         CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("Style", "padding: 2px;margin-top:0px")
         __ctrl.CommandName = "AddRow"
-        __ctrl.TabIndex = CType(8, Short)
+        __ctrl.TabIndex = 8
         __ctrl.CssClass = "NewButton"
         __ctrl.ID = "imgAdd"
         __ctrl.ToolTip = "Add Item"
@@ -565,7 +565,7 @@ Partial Public Class ns_medicinerequest_aspx
         __ctrl.CssClass = "NewButton"
         __ctrl.ID = "imgclear"
         __ctrl.ToolTip = "Clear Item"
-        __ctrl.TabIndex = CType(8, Short)
+        __ctrl.TabIndex = 8
 
         __BuildControl__control72 = __ctrl
     End Function
@@ -583,7 +583,7 @@ Partial Public Class ns_medicinerequest_aspx
         __ctrl.TemplateControl = Me
         __ctrl.ID = "tdtotal"
         CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("style", "font-size: 12px; font-weight: bold; text-align: right;color:Red;white-space:initial;width:22% !important")
-        Dim __parser As System.Web.UI.IParserAccessor = CType(__ctrl, System.Web.UI.IParserAccessor)
+        Dim __parser As System.Web.UI.IParserAccessor = __ctrl
 
         __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                0.00" & vbCrLf & "                            "))
 
@@ -598,7 +598,7 @@ Partial Public Class ns_medicinerequest_aspx
     '''</remarks>
     <System.Diagnostics.DebuggerNonUserCodeAttribute()> _
     Private Sub __BuildControl__control47(ByVal __ctrl As System.Web.UI.Control)
-        Dim __parser As System.Web.UI.IParserAccessor = CType(__ctrl, System.Web.UI.IParserAccessor)
+        Dim __parser As System.Web.UI.IParserAccessor = __ctrl
 
         __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(3307, 304, True))
         Dim __ctrl48 As System.Web.UI.HtmlControls.HtmlInputText = Me.__BuildControl__control48()
@@ -697,7 +697,7 @@ Partial Public Class ns_medicinerequest_aspx
     '''</remarks>
     <System.Diagnostics.DebuggerNonUserCodeAttribute()> _
     Private Sub __BuildControl__control74(ByVal __ctrl As System.Web.UI.Control)
-        Dim __parser As System.Web.UI.IParserAccessor = CType(__ctrl, System.Web.UI.IParserAccessor)
+        Dim __parser As System.Web.UI.IParserAccessor = __ctrl
 
         __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(4957, 2439, True))
     End Sub

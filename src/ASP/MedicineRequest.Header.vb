@@ -43,7 +43,7 @@ Partial Public Class ns_medicinerequest_aspx
 
     <DebuggerNonUserCode()>
     Private Sub __BuildControl__control2(ByVal __ctrl As Control)
-        Dim parser As IParserAccessor = CType(__ctrl, IParserAccessor)
+        Dim parser As IParserAccessor = __ctrl
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                <div class=""divNormalMessage"">" & vbCrLf & "                    Processing.. Please Wait...</div>" & vbCrLf & "            "))
     End Sub
 
@@ -457,7 +457,7 @@ Partial Public Class ns_medicinerequest_aspx
         ctrl.ApplyStyleSheetSkin(Me)
         ctrl.ID = "DdlPrioriytStat"
         ctrl.CssClass = "input_allocate Mandatory"
-        ctrl.TabIndex = CShort(3)
+        ctrl.TabIndex = 3
         CType(ctrl, IAttributeAccessor).SetAttribute("style", "width:95%;margin-left:-2px")
         Me.__BuildControl__control4(ctrl.Items)
         Return ctrl
