@@ -82,7 +82,6 @@ Partial Public Class ns_medicinerequest_aspx
 
     <DebuggerNonUserCode()>
     Private Function __BuildControlRptItemDetails() As Repeater
-        Dim result As Repeater
         Dim newControl As Repeater = New Repeater()
         ' The field is assigned as the control is built, so page code can reach it by name once
         ' the tree exists.
@@ -99,13 +98,11 @@ Partial Public Class ns_medicinerequest_aspx
         ' The repeater and all its items are left out of the output until code sets Visible to
         ' True. Script cannot find its fields while it is hidden.
         newControl.Visible = False
-        result = newControl
-        Return result
+        Return newControl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControlbtnView() As Button
-        Dim result As Button
         Dim newControl As Button = New Button()
         btnView = newControl
         newControl.TemplateControl = Me
@@ -116,13 +113,11 @@ Partial Public Class ns_medicinerequest_aspx
         DirectCast(newControl, IAttributeAccessor).SetAttribute("Style", " height: 30px; width: 100px;")
         ' View Previous comes just before Save in tab order, at 9 and 10.
         newControl.TabIndex = 9
-        result = newControl
-        Return result
+        Return newControl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControlbtSave() As Button
-        Dim result As Button
         Dim newControl As Button = New Button()
         btSave = newControl
         newControl.TemplateControl = Me
@@ -135,13 +130,11 @@ Partial Public Class ns_medicinerequest_aspx
         ' therefore does not trigger Save.
         newControl.UseSubmitBehavior = False
         newControl.TabIndex = 10
-        result = newControl
-        Return result
+        Return newControl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControlbtndummy() As Button
-        Dim result As Button
         Dim newControl As Button = New Button()
         btndummy = newControl
         newControl.TemplateControl = Me
@@ -152,8 +145,7 @@ Partial Public Class ns_medicinerequest_aspx
         ' Hidden with CSS rather than Visible=False, so the button still renders and stays
         ' reachable from client script.
         DirectCast(newControl, IAttributeAccessor).SetAttribute("Style", "height: 30px; width: 100px;display:none;")
-        result = newControl
-        Return result
+        Return newControl
     End Function
 
     <DebuggerNonUserCode()>
@@ -243,20 +235,17 @@ Partial Public Class ns_medicinerequest_aspx
 
     <DebuggerNonUserCode()>
     Private Function __BuildControlUpdatePanel1() As UpdatePanel
-        Dim result As UpdatePanel
         Dim newControl As UpdatePanel = New UpdatePanel()
         UpdatePanel1 = newControl
         ' Everything built by __BuildControl__control3 lives in this panel and is re-rendered on
         ' partial postbacks.
         newControl.ContentTemplate = New CompiledTemplateBuilder(New BuildTemplateMethod(AddressOf __BuildControl__control3))
         newControl.ID = "UpdatePanel1"
-        result = newControl
-        Return result
+        Return newControl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControlMedicineRequest() As HtmlForm
-        Dim result As HtmlForm
         Dim newControl As HtmlForm = New HtmlForm()
         MedicineRequest = newControl
         newControl.ID = "MedicineRequest"
@@ -308,8 +297,7 @@ Partial Public Class ns_medicinerequest_aspx
         updatePanel = __BuildControlUpdatePanel1()
         parser.AddParsedSubObject(updatePanel)
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "  " & vbCrLf & "    <!--SummaryDiv""-->" & vbCrLf & "    "))
-        result = newControl
-        Return result
+        Return newControl
     End Function
 
     <DebuggerNonUserCode()>
@@ -383,8 +371,7 @@ Partial Public Class ns_medicinerequest_aspx
 
     <DebuggerNonUserCode()>
     Public Overrides Function GetTypeHashCode() As Integer
-        Dim result As Integer = 93550801
-        Return result
+        Return 93550801
     End Function
 
     <DebuggerNonUserCode()>
