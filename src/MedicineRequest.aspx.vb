@@ -31,10 +31,8 @@ Partial Public Class NS_MedicineRequest
             Dim PatientDt As New DataTable
             Dim objmedrequest As New IPMedicineRequestBLL
             Dim DT_PayMode As New DataTable
-            Dim strPaymentMode As String
             Dim dtVisitDate As Date
             Dim PhHospitalCode As String
-            Dim strBedStatus As String
             Dim IsBlockIpCredit As Boolean = False
 
             If Not IsNothing(Request("VisitDate")) Then
@@ -454,13 +452,11 @@ bottomPayMnthod:        If Not IsDBNull(PatientDt.Rows(0)("PTC_TYPE")) Then
         Dim arcount As New ArrayList
         Dim arcountDel As New ArrayList
         Dim arcountSave As New ArrayList
-        Dim CancelReason As String = ""
         Dim MedReqNo As String = ""
         Dim NlessCommMed As String = ""
         Dim addmedcount As Integer = 1
         Dim DsMrn As String
         Dim dtVscAndPhHoCode As DataTable
-        Dim dtOuCode As New DataTable
         Try
             If txtDocName.Value = "" Then
                 HidDocCode.Value = ""
@@ -728,20 +724,16 @@ bottomPayMnthod:        If Not IsDBNull(PatientDt.Rows(0)("PTC_TYPE")) Then
         Dim objMedRequest As New IPMedicineRequestBLL
         Dim chk As String = ""
         Dim addmedcount As Integer = 1
-        Dim savecount As Integer = 0
 
         Dim totalamt As Double = 0.0
-        Dim incrTotAmount As Double = 0.0
         Dim NoPharmMed As String = ""
         Dim AllergicNsCommMed As String = ""
         Dim GnAlg As New GenFunction
         Dim i As Integer
         Dim drFor As DataRow
         Dim dtCommonMed As DataTable
-        Dim templateCode As String
         Dim amtSum As Double
         Dim dtPhAvail As DataTable
-        Dim drAddItem As DataRow
         Dim IPPres As IPPrescriptionBLL
         Dim genFun As GenFunction
         Dim rptAdd As Repeater
@@ -815,7 +807,6 @@ bottomPayMnthod:        If Not IsDBNull(PatientDt.Rows(0)("PTC_TYPE")) Then
                     drAdd("Strip") = drFor("ITN_STRIP")
                     drAdd("Pack") = drFor("itn_pack")
 
-                    savecount = addmedcount
                     drAdd("BILLNO") = "N"
                     If drAdd("Qty") = "0" Then
                         If chk = "" Then
@@ -884,11 +875,9 @@ bottomPayMnthod:        If Not IsDBNull(PatientDt.Rows(0)("PTC_TYPE")) Then
         _genfun.CheckSession()
         Dim MenuBLL As New MenuBLL
         Dim dt As New DataTable
-        Dim isdeletable As Boolean = False
         Dim hasPayMnthEdit As Boolean = False
         Dim objsetting As New HospitalSettingsDto
         Dim objelalbll As New SettingsBLL
-        Dim hasMedRemarks As Boolean = False
         objsetting = objelalbll.GetHospitalSettings
         decimalCount = objsetting.HospitalDecimal
         ADecimal = objsetting.HospitalDecimal
@@ -957,10 +946,8 @@ bottomPayMnthod:        If Not IsDBNull(PatientDt.Rows(0)("PTC_TYPE")) Then
     End Sub
     Public Function GetPriority() As String
         Dim IPMedReq As New IPMedicineRequestBLL
-        Dim chk As New GenFunction
         Dim ocpriority As String
         Dim OuCodeGridpriority As String = ""
-        Dim ocpriorityCA As String = ""
         Dim dtOCpriority As New DataTable
 
         If hdnEntryFrom.Value = "CA" Then
@@ -1019,7 +1006,6 @@ bottomPayMnthod:        If Not IsDBNull(PatientDt.Rows(0)("PTC_TYPE")) Then
     End Function
     Public Function FillRpt_pharmacy() As Boolean
         Dim PharmacyBLLObj As New InPatientBLL
-        Dim objpharamsy As New PharmacyBLL
 
 
         Try
@@ -1045,7 +1031,6 @@ bottomPayMnthod:        If Not IsDBNull(PatientDt.Rows(0)("PTC_TYPE")) Then
         Dim totalamt As Double = 0.0
         Dim incrTotAmount As Double = 0.0
         Dim objphmest As New PharmacyBLL
-        Dim dtMedPhAvail As New DataTable
         Dim dr As DataRow
         Dim objmedrequest As New IPMedicineRequestBLL
         Dim chk As New GenFunction
@@ -1073,10 +1058,8 @@ bottomPayMnthod:        If Not IsDBNull(PatientDt.Rows(0)("PTC_TYPE")) Then
         dt.Columns.Add("Strip")
         dt.Columns.Add("Pack")
 
-        Dim NoPharmMed As String = ""
         Dim ItemSlnoDelete As Integer
 
-        Dim dtPhAvail As DataTable
         Select Case e.CommandName
             Case "AddRow"
                 If (CType(RptAddItems.Controls(RptAddItems.Controls.Count - 1).Controls(0).FindControl("hidFootGenericCode"), HtmlInputHidden).Value = "" Or CType(RptAddItems.Controls(RptAddItems.Controls.Count - 1).Controls(0).FindControl("TxtGenericName"), HtmlInputText).Value = "") Then
@@ -1528,7 +1511,6 @@ bottomPayMnthod:        If Not IsDBNull(PatientDt.Rows(0)("PTC_TYPE")) Then
                 btnView.Text = "View Previous"
             Case "RepeatMedicine"
                 Dim dtAddItems As New DataTable
-                Dim dt As New DataTable
                 dtAddItems.Columns.Add("Slno")
                 dtAddItems.Columns.Add("Generic")
                 dtAddItems.Columns.Add("GenericCode")
@@ -1705,7 +1687,6 @@ bottomPayMnthod:        If Not IsDBNull(PatientDt.Rows(0)("PTC_TYPE")) Then
         Dim MenuBLL As New MenuBLL
         Dim dt1 As New DataTable
         Dim userdr As UserRightsDto
-        Dim moduleName As New System.Text.StringBuilder
         Dim conobj As UserProfileDAL
         userdr = New UserRightsDto
         conobj = New UserProfileDAL
