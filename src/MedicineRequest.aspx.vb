@@ -445,7 +445,7 @@ bottomPayMnthod:        If Not IsDBNull(PatientDt.Rows(0)("PTC_TYPE")) Then
     Private Sub SaveMedicineRequest()
         Dim IPMedReqDtl As New IPMedicineRequestDto
         Dim IPMedReqDtlAray As New List(Of IPMedicineRequestDto)
-        Dim NurseMasterBLLObj As New IPMedicineRequestBLL
+        Dim MedicineRequestBLLObj As New IPMedicineRequestBLL
         Dim CASettingsBLLObj As New CASettingsBLL
 
         Dim chk As New GenFunction
@@ -522,7 +522,7 @@ bottomPayMnthod:        If Not IsDBNull(PatientDt.Rows(0)("PTC_TYPE")) Then
             IPMedReqDtl.MultiHospitalCode = Session("HoCode").ToString.Trim
 
             If IPMedReqDtl.ReqNo = "" Then
-                MedReqNo = NurseMasterBLLObj.GetMedRequestNumber(Session("HoCode").ToString.Trim)
+                MedReqNo = MedicineRequestBLLObj.GetMedRequestNumber(Session("HoCode").ToString.Trim)
             Else
                 MedReqNo = IPMedReqDtl.ReqNo
             End If
@@ -534,7 +534,7 @@ bottomPayMnthod:        If Not IsDBNull(PatientDt.Rows(0)("PTC_TYPE")) Then
                     If hdnedit.Value = "" Then
                         Dim medcode As String = CType(RptAddItems.Items(IdxMed).FindControl("hidMedicineCode"), HtmlInputHidden).Value
                         Dim ipno As String = Request.QueryString("IpNo").ToString
-                        dt = NurseMasterBLLObj.GetMedicinceCounts(medcode, ipno)
+                        dt = MedicineRequestBLLObj.GetMedicinceCounts(medcode, ipno)
                         If dt.Rows.Count > 0 Then
                             If Not IsDBNull(dt.Rows(0)("DRN_QTY")) AndAlso Not IsDBNull(dt.Rows(0)("DRN_SALEQTY")) AndAlso Not IsDBNull(dt.Rows(0)("DRN_CANCELQTY")) Then
                                 If dt.Rows(0)("DRN_QTY") > (dt.Rows(0)("DRN_SALEQTY") + dt.Rows(0)("DRN_CANCELQTY")) Then
@@ -546,7 +546,7 @@ bottomPayMnthod:        If Not IsDBNull(PatientDt.Rows(0)("PTC_TYPE")) Then
                     ElseIf (CType(RptAddItems.Items(IdxMed).FindControl("hidSaved"), HtmlInputHidden).Value = 0) Then
                         Dim medcode As String = CType(RptAddItems.Items(IdxMed).FindControl("hidMedicineCode"), HtmlInputHidden).Value
                         Dim ipno As String = Request.QueryString("IpNo").ToString
-                        dt = NurseMasterBLLObj.GetMedicinceCounts(medcode, ipno)
+                        dt = MedicineRequestBLLObj.GetMedicinceCounts(medcode, ipno)
                         If dt.Rows.Count > 0 Then
                             If Not IsDBNull(dt.Rows(0)("DRN_QTY")) AndAlso Not IsDBNull(dt.Rows(0)("DRN_SALEQTY")) AndAlso Not IsDBNull(dt.Rows(0)("DRN_CANCELQTY")) Then
                                 If dt.Rows(0)("DRN_QTY") > (dt.Rows(0)("DRN_SALEQTY") + dt.Rows(0)("DRN_CANCELQTY")) Then
@@ -647,20 +647,20 @@ bottomPayMnthod:        If Not IsDBNull(PatientDt.Rows(0)("PTC_TYPE")) Then
                 If hdnEntryFrom.Value <> "CA" Then
                     If (Request("CallFrom") = "PMR") Then
                         IPMedReqDtl.ReqNo = Request("reqid")
-                        SavedMedicineReqNo = NurseMasterBLLObj.SaveMedicineRequestPMR(IPMedReqDtl, IPMedReqDtlAray)
+                        SavedMedicineReqNo = MedicineRequestBLLObj.SaveMedicineRequestPMR(IPMedReqDtl, IPMedReqDtlAray)
                     Else
-                        SavedMedicineReqNo = NurseMasterBLLObj.SaveMedicineRequest(IPMedReqDtl, IPMedReqDtlAray, "", "")
+                        SavedMedicineReqNo = MedicineRequestBLLObj.SaveMedicineRequest(IPMedReqDtl, IPMedReqDtlAray, "", "")
                     End If
                 Else
-                    SavedMedicineReqNo = NurseMasterBLLObj.SaveMedicineRequest(IPMedReqDtl, IPMedReqDtlAray, "CA", "")
+                    SavedMedicineReqNo = MedicineRequestBLLObj.SaveMedicineRequest(IPMedReqDtl, IPMedReqDtlAray, "CA", "")
                 End If
             Else
                 IPMedReqDtl.CO_Code = hidCommnmedCode.Value
                 IPMedReqDtl.ReqNo = MedReqNo
                 If hdnEntryFrom.Value <> "CA" Then
-                    SavedMedicineReqNo = NurseMasterBLLObj.SaveMedicineRequestForCommonPackage(IPMedReqDtl, IPMedReqDtlAray, "")
+                    SavedMedicineReqNo = MedicineRequestBLLObj.SaveMedicineRequestForCommonPackage(IPMedReqDtl, IPMedReqDtlAray, "")
                 Else
-                    SavedMedicineReqNo = NurseMasterBLLObj.SaveMedicineRequestForCommonPackage(IPMedReqDtl, IPMedReqDtlAray, "CA")
+                    SavedMedicineReqNo = MedicineRequestBLLObj.SaveMedicineRequestForCommonPackage(IPMedReqDtl, IPMedReqDtlAray, "CA")
                 End If
             End If
 
@@ -877,8 +877,8 @@ bottomPayMnthod:        If Not IsDBNull(PatientDt.Rows(0)("PTC_TYPE")) Then
         Dim dt As New DataTable
         Dim hasPayMnthEdit As Boolean = False
         Dim objsetting As New HospitalSettingsDto
-        Dim objelalbll As New SettingsBLL
-        objsetting = objelalbll.GetHospitalSettings
+        Dim objsettingbll As New SettingsBLL
+        objsetting = objsettingbll.GetHospitalSettings
         decimalCount = objsetting.HospitalDecimal
         ADecimal = objsetting.HospitalDecimal
         If Request("EntryFrom") = "CA" Or Request("EntryFrom") = "CD" Then
@@ -1005,11 +1005,11 @@ bottomPayMnthod:        If Not IsDBNull(PatientDt.Rows(0)("PTC_TYPE")) Then
         End Try
     End Function
     Public Function FillRpt_pharmacy() As Boolean
-        Dim PharmacyBLLObj As New InPatientBLL
+        Dim InPatientBLLObj As New InPatientBLL
 
 
         Try
-            _DtPharmacy = PharmacyBLLObj.GetAllPharmacies()
+            _DtPharmacy = InPatientBLLObj.GetAllPharmacies()
             Dim rblist As DropDownList
             rblist = TryCast(RptAddItems.Controls(RptAddItems.Controls.Count - 1).Controls(0).FindControl("DdlPharmasyrpt"), DropDownList)
             rblist.DataSource = _DtPharmacy
