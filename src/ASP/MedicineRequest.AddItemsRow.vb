@@ -305,8 +305,7 @@ Partial Public Class ns_medicinerequest_aspx
 
     ''' <summary>
     ''' Builds the per-row edit button. TemplateControl = Me resolves the relative ImageUrl against
-    ''' this template's folder: "../Img/Edit.png" from modules/Templates points to
-    ''' modules/Img/Edit.png.
+    ''' the page's folder: "../Img/Edit.png" from ~/NS/ points to ~/Img/Edit.png.
     ''' </summary>
     Private Function __BuildControl__control45() As ImageButton
 
